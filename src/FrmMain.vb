@@ -63,8 +63,9 @@ Public Class FrmMain
         ' Lic is assigned only by the login dialog, and the FTP service below reads its port, user
         ' and password, so login must come first.
         ShowLoginForm()
+        If Lic Is Nothing Then Exit Sub
         _ftp = New UTS_Core.UTSModule.FtpService(UTS_Core.UTSModule.UtsRegistry.FtpHost, Lic.FtpPort, Lic.FtpUser, Lic.FtpPwd)
-        Me.Text = $"{Application.ProductName} {Application.ProductVersion})"
+        Me.Text = $"{Application.ProductName} {Application.ProductVersion}"
         Dim cmd As String = $"{Application.StartupPath}\ScreenCapture\AMCAP.exe"
         ' The camera program is launched only when no AMCAP process is running. The screen capture
         ' program below is launched every time.
@@ -676,7 +677,7 @@ Public Class FrmMain
                 ' Tab 1 is market repair. Its request is marked repaired and linked to a repair
                 ' log id.
                 If TabRepairSource.SelectedIndex = 1 Then
-                    Dim wherestr = $"`{UTS_Core.UTSModule.DbTableModel.Customer.RepairLogTable.ColNames.SN}` = '{SqlEscape(currSn)}' order by id limit 1"
+                    Dim wherestr = $"`{UTS_Core.UTSModule.DbTableModel.Customer.RepairLogTable.ColNames.SN}` = '{SqlEscape(currSn)}' order by id desc limit 1"
                     Dim __id = CType(db.ExecuteScalar(db.CmdHelper.DbSearch(UTS_Core.UTSModule.UtsDb.RemotePrivateDb, $"{UTS_Core.UTSModule.DbTableModel.Customer.RepairLogTable.ColNames.ID}",
                                                           proLogTable, wherestr)), Integer)
 
