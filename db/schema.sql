@@ -1,7 +1,7 @@
 -- The tables of the UTS database that the repair station reads and writes, in plain MariaDB.
 
 CREATE TABLE `ProjectList` (
-  `ID` INT NOT NULL PRIMARY KEY,
+  `ID` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `ProjectName` VARCHAR(100) NOT NULL
 ) DEFAULT CHARSET = utf8mb4;
 

@@ -203,8 +203,8 @@ Public Class Grid
     ''' <summary>
     ''' A ticked or unticked box is kept as soon as the user clicks it.
     ''' </summary>
-    Private Sub View_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs) Handles View.CurrentCellDirtyStateChanged
-        If View.IsCurrentCellDirty Then View.CommitEdit(DataGridViewDataErrorContexts.Commit)
+    Private Sub View_CellTicked(sender As Object, e As EventArgs) Handles View.CurrentCellDirtyStateChanged, View.CellContentClick
+        If TypeOf View.CurrentCell Is DataGridViewCheckBoxCell Then View.CommitEdit(DataGridViewDataErrorContexts.Commit)
     End Sub
 
     Private Sub View_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles View.CellPainting
