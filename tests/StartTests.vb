@@ -54,9 +54,14 @@ Public Class StartTests
     <Fact>
     Public Sub CancelledSignInClosesTheMainWindowWithoutAnError()
         Login.LoginParams.IsShowLoginForm = True
+        Dim errors As New List(Of Exception)
+        Dim onError As Threading.ThreadExceptionEventHandler = Sub(sender, e) errors.Add(e.Exception)
+        AddHandler Application.ThreadException, onError
         Using form As New FrmMain
             Answer(Of Login.LoginForm)(Sub(dialog) CType(dialog.CancelButton, Button).PerformClick(), AddressOf form.Show)
             Application.DoEvents()
+            RemoveHandler Application.ThreadException, onError
+            Assert.Empty(errors)
             Assert.False(form.Visible)
             Assert.Null(form.Lic)
             Assert.Empty(form.CboRepairType.Items)
