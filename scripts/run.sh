@@ -42,7 +42,11 @@ fi
 
 if [ -z "${DISPLAY:-}" ]; then
   export DISPLAY=:99
-  [ -e /tmp/.X11-unix/X99 ] || { nohup Xvfb :99 -screen 0 1280x1024x24 -nolisten tcp >/tmp/uts_xvfb.log 2>&1 & sleep 1; }
+  if ! pgrep -f "Xvfb :99" >/dev/null; then
+    rm -f /tmp/.X99-lock /tmp/.X11-unix/X99
+    nohup Xvfb :99 -screen 0 1280x1024x24 -nolisten tcp >/tmp/uts_xvfb.log 2>&1 &
+    sleep 1
+  fi
 fi
 
 export LANG=zh_CN.UTF-8 DOTNET_CLI_UI_LANGUAGE=en
