@@ -9,9 +9,7 @@ Public Class CommitTests
         ' The technician's text keeps its quote and backslash.
         Dim scheme = $"更换 U3 'B\1' {Guid.NewGuid:N}"
         Using form = OpenMain()
-            Search(form, p.Barcode)
-            form.TvwTestLog.SelectedNode = form.TvwTestLog.Nodes(0).Nodes(0).Nodes(0)
-            Choose(form, c, scheme)
+            PrepareLineRepair(form, p, c, scheme)
             Dim first = PutPhoto(form, 0, 64)
             Dim third = PutPhoto(form, 2, 80)
             form.BtnCommit.PerformClick()
@@ -62,9 +60,7 @@ Public Class CommitTests
         Dim c = NewChoices()
         ' Nothing listens on port 1 of this machine.
         Using form = OpenMain(ftpPort:=1)
-            Search(form, p.Barcode)
-            form.TvwTestLog.SelectedNode = form.TvwTestLog.Nodes(0).Nodes(0).Nodes(0)
-            Choose(form, c, "补焊")
+            PrepareLineRepair(form, p, c, "补焊")
             Dim photo = PutPhoto(form, 0)
             Dim messages = MessagesOf(AddressOf form.BtnCommit.PerformClick)
             DeleteSavedPhotos(form)
@@ -97,5 +93,14 @@ Public Class CommitTests
         For Each request As DataRow In Query("SELECT * FROM RepairRequest WHERE Barcode = @p0", p.Barcode).Rows
             Assert.Equal({"已维修", c.ResultId, record("ID"), UserId}, {request("Progress"), request("RepairResult"), request("RepairDoneLogId"), request("RepairUserId")})
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Searches the barcode, selects its failed run and picks the choices and scheme.
+    ''' </summary>
+    Private Shared Sub PrepareLineRepair(form As FrmMain, p As Product, c As Choices, scheme As String)
+        Search(form, p.Barcode)
+        form.TvwTestLog.SelectedNode = form.TvwTestLog.Nodes(0).Nodes(0).Nodes(0)
+        Choose(form, c, scheme)
     End Sub
 End Class

@@ -194,7 +194,7 @@ Public Class Grid
     End Sub
 
     Friend Sub FitLastColumn()
-        Dim last = View.Columns.GetLastColumn(DataGridViewElementStates.Visible, DataGridViewElementStates.None)
+        Dim last = View.Columns.Cast(Of DataGridViewColumn).LastOrDefault(Function(col) col.Visible)
         For Each col As DataGridViewColumn In View.Columns
             col.AutoSizeMode = If(_extendLastCol AndAlso col Is last, DataGridViewAutoSizeColumnMode.Fill, DataGridViewAutoSizeColumnMode.NotSet)
         Next
