@@ -37,7 +37,7 @@ if ! (exec 3<>"/dev/tcp/$(setting FtpHost)/$ftp_port") 2>/dev/null; then
   mkdir -p /tmp/uts_ftp
   nohup /usr/bin/python3 -m pyftpdlib -i "$(setting FtpHost)" -p "$ftp_port" -w -u "$(setting FtpUser)" \
     -P "$(setting FtpPwd)" -d /tmp/uts_ftp >/tmp/uts_ftp.log 2>&1 &
-  sleep 1
+  for _ in $(seq 50); do (exec 3<>"/dev/tcp/$(setting FtpHost)/$ftp_port") 2>/dev/null && break; sleep 0.2; done
 fi
 
 if [ -z "${DISPLAY:-}" ]; then
@@ -45,7 +45,7 @@ if [ -z "${DISPLAY:-}" ]; then
   if ! pgrep -f "Xvfb :99" >/dev/null; then
     rm -f /tmp/.X99-lock /tmp/.X11-unix/X99
     nohup Xvfb :99 -screen 0 1280x1024x24 -nolisten tcp >/tmp/uts_xvfb.log 2>&1 &
-    sleep 1
+    for _ in $(seq 50); do [ -e /tmp/.X11-unix/X99 ] && break; sleep 0.2; done
   fi
 fi
 

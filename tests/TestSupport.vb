@@ -200,15 +200,11 @@ Friend Module TestSupport
     End Function
 
     ''' <summary>
-    ''' The values of one column of a grid, from row 1 on.
+    ''' The IDs that a grid shows, from row 1 on.
     ''' </summary>
-    Function GridColumn(grid As FlexCell.Grid, name As String) As String()
-        Dim col = Enumerable.Range(1, grid.Cols - 1).First(Function(c) grid.Cell(0, c).Text = name)
-        Return Enumerable.Range(1, grid.Rows - 1).Select(Function(r) grid.Cell(r, col).Text).ToArray()
-    End Function
-
     Function GridIds(grid As FlexCell.Grid) As Integer()
-        Return GridColumn(grid, "ID").Select(Function(id) CInt(id)).ToArray()
+        Dim col = Enumerable.Range(1, grid.Cols - 1).First(Function(c) grid.Cell(0, c).Text = "ID")
+        Return Enumerable.Range(1, grid.Rows - 1).Select(Function(r) CInt(grid.Cell(r, col).Text)).ToArray()
     End Function
 
     ''' <summary>
