@@ -48,7 +48,6 @@ Public Class Grid
         View.AllowUserToAddRows = False
         View.AllowUserToDeleteRows = False
         View.RowHeadersWidthSizeMode = DataGridViewRowHeadersWidthSizeMode.AutoSizeToAllHeaders
-        View.ScrollBars = ScrollBars.Both
         Controls.Add(View)
     End Sub
 
