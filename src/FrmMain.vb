@@ -22,8 +22,8 @@ Public Class FrmMain
     End Class
 
     ''' <summary>
-    ''' Product id and document number of the newest repair request from the last request search.
-    ''' The market repair commit uses them.
+    ''' Product id and document number of the newest repair request from the last request search,
+    ''' or 0 and Nothing when it found none. The market repair commit uses them.
     ''' </summary>
     Private _pid As Integer
     Private _num As String
@@ -292,6 +292,8 @@ Public Class FrmMain
         End Using
 
         If repairTable Is Nothing OrElse repairTable.Rows.Count = 0 Then
+            _pid = 0
+            _num = Nothing
             MsgBox("未查询到报修记录！")
             Exit Sub
         End If
@@ -616,8 +618,10 @@ Public Class FrmMain
                 Exit Sub
             End If
             UTS_Core.DebugLog.ApplicationLog.WriteInfoLog($"生产返修录入，条码：{currSn}")
+            ' A market record has no test run, so nothing of an earlier line record is kept.
+            _productRepairData = New ProductRepairData
             ' Product id and document number come from the last SearchRepairRequest, not from
-            ' TxtMarketSn. They keep whatever that search stored.
+            ' TxtMarketSn. A search that finds no request leaves them empty.
             _productRepairData.ProductID = _pid
             _productRepairData.DUT_SN = currSn
             _productRepairData.RepairSource = "市场返修"
@@ -681,9 +685,8 @@ Public Class FrmMain
                     Dim __id = CType(db.ExecuteScalar(db.CmdHelper.DbSearch(UTS_Core.UTSModule.UtsDb.RemotePrivateDb, $"{UTS_Core.UTSModule.DbTableModel.Customer.RepairLogTable.ColNames.ID}",
                                                           proLogTable, wherestr)), Integer)
 
-                    ' This update matches every request row with the barcode, not only the newest
-                    ' one shown in the tree.
-                    wherestr = $"`{UTS_Core.UTSModule.DbTableModel.Customer.RepairRequestTable.ColNames.Barcode}` = '{SqlEscape(currSn)}'"
+                    ' Only the newest request of the barcode, the one shown in the tree, is closed.
+                    wherestr = $"`{UTS_Core.UTSModule.DbTableModel.Customer.RepairRequestTable.ColNames.Barcode}` = '{SqlEscape(currSn)}' Order by ID Desc Limit 1"
                     ' The insert has already run, so the field dictionary is emptied and reused
                     ' for the request update.
                     fileds.Clear()

@@ -72,13 +72,16 @@ Public Class CommitTests
     End Sub
 
     <Fact>
-    Public Sub MarketRepairCommitClosesTheRequestWithTheNewRecord()
+    Public Sub MarketRepairCommitClosesTheNewestRequestWithTheNewRecord()
         Dim p = NewProduct()
         Dim c = NewChoices()
-        Dim earlier = AddRepairLog(p.Barcode, p.ErrCode, p.TestPlan, p.FailSteps)
         Sql("INSERT INTO RepairRequest (ProductID, Barcode, DocuNumber, CreateDate, Progress) VALUES (@p0, @p1, 'RR-OLD', NOW(), '待维修')", p.Id, p.Barcode)
         Sql("INSERT INTO RepairRequest (ProductID, Barcode, DocuNumber, CreateDate, Progress) VALUES (@p0, @p1, 'RR-NEW', NOW(), '待维修')", p.Id, p.Barcode)
         Using form = OpenMain()
+            ' An earlier line repair of the barcode: its test run must not pass on to the market
+            ' record.
+            PrepareLineRepair(form, p, c, "补焊")
+            form.BtnCommit.PerformClick()
             form.TabRepairSource.SelectedIndex = 1
             form.TxtMarketSn.Text = p.Barcode
             PressEnter(form.TxtMarketSn)
@@ -87,12 +90,31 @@ Public Class CommitTests
             Assert.Equal("PASS", form.lblPassFailDisplay.Text)
         End Using
 
-        Dim record = Query("SELECT * FROM RepairLog WHERE SN = @p0 AND ID <> @p1", p.Barcode, earlier).Rows.Cast(Of DataRow).Single()
-        Assert.Equal({"市场返修", "RR-NEW", "更换主板"}, {record("RepairSource"), record("DocuNumber"), record("RepairComment")})
-        Assert.Equal(p.Id, record("ProductId"))
-        For Each request As DataRow In Query("SELECT * FROM RepairRequest WHERE Barcode = @p0", p.Barcode).Rows
-            Assert.Equal({"已维修", c.ResultId, record("ID"), UserId}, {request("Progress"), request("RepairResult"), request("RepairDoneLogId"), request("RepairUserId")})
-        Next
+        Dim record = Query("SELECT * FROM RepairLog WHERE SN = @p0 AND RepairSource = '市场返修'", p.Barcode).Rows.Cast(Of DataRow).Single()
+        Assert.Equal({"RR-NEW", "更换主板", "", "", ""}, {record("DocuNumber"), record("RepairComment"), record("TestPlan"), record("FailSteps"), record("FailMsg")})
+        Assert.Equal({p.Id, 0, 0, 0}, {record("ProductId"), record("ProjectStationIndex"), record("OrderID"), record("TestLogID")})
+        Dim requests = Query("SELECT * FROM RepairRequest WHERE Barcode = @p0 ORDER BY ID", p.Barcode).Rows
+        Assert.Equal({"待维修", DBNull.Value}, {requests(0)("Progress"), requests(0)("RepairDoneLogId")})
+        Assert.Equal({"已维修", c.ResultId, record("ID"), UserId}, {requests(1)("Progress"), requests(1)("RepairResult"), requests(1)("RepairDoneLogId"), requests(1)("RepairUserId")})
+    End Sub
+
+    <Fact>
+    Public Sub MarketRepairCommitAfterARequestSearchThatFindsNothingTakesNoEarlierRequest()
+        Dim p = NewProduct()
+        Dim other = NewProduct()
+        Dim c = NewChoices()
+        Sql("INSERT INTO RepairRequest (ProductID, Barcode, DocuNumber, CreateDate, Progress) VALUES (@p0, @p1, 'RR-P', NOW(), '待维修')", p.Id, p.Barcode)
+        Using form = OpenMain()
+            form.TabRepairSource.SelectedIndex = 1
+            form.TxtMarketSn.Text = p.Barcode
+            PressEnter(form.TxtMarketSn)
+            form.TxtMarketSn.Text = other.Barcode
+            Assert.Equal({"未查询到报修记录！"}, MessagesOf(Sub() PressEnter(form.TxtMarketSn)))
+            Choose(form, c, "更换主板")
+            form.BtnCommit.PerformClick()
+        End Using
+        Dim record = Query("SELECT * FROM RepairLog WHERE SN = @p0", other.Barcode).Rows.Cast(Of DataRow).Single()
+        Assert.Equal({0, ""}, {record("ProductId"), record("DocuNumber")})
     End Sub
 
     ''' <summary>
