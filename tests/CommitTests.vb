@@ -98,25 +98,6 @@ Public Class CommitTests
         Assert.Equal({"已维修", c.ResultId, record("ID"), UserId}, {requests(1)("Progress"), requests(1)("RepairResult"), requests(1)("RepairDoneLogId"), requests(1)("RepairUserId")})
     End Sub
 
-    <Fact>
-    Public Sub MarketRepairCommitAfterARequestSearchThatFindsNothingTakesNoEarlierRequest()
-        Dim p = NewProduct()
-        Dim other = NewProduct()
-        Dim c = NewChoices()
-        Sql("INSERT INTO RepairRequest (ProductID, Barcode, DocuNumber, CreateDate, Progress) VALUES (@p0, @p1, 'RR-P', NOW(), '待维修')", p.Id, p.Barcode)
-        Using form = OpenMain()
-            form.TabRepairSource.SelectedIndex = 1
-            form.TxtMarketSn.Text = p.Barcode
-            PressEnter(form.TxtMarketSn)
-            form.TxtMarketSn.Text = other.Barcode
-            Assert.Equal({"未查询到报修记录！"}, MessagesOf(Sub() PressEnter(form.TxtMarketSn)))
-            Choose(form, c, "更换主板")
-            form.BtnCommit.PerformClick()
-        End Using
-        Dim record = Query("SELECT * FROM RepairLog WHERE SN = @p0", other.Barcode).Rows.Cast(Of DataRow).Single()
-        Assert.Equal({0, ""}, {record("ProductId"), record("DocuNumber")})
-    End Sub
-
     ''' <summary>
     ''' Searches the barcode, selects its failed run and picks the choices and scheme.
     ''' </summary>

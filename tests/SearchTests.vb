@@ -32,6 +32,7 @@ Public Class SearchTests
         Sql("INSERT INTO RepairRequest (ProductID, Barcode, DocuNumber, FaultSource, ErrName, ErrDesc, CreateDate, Progress) " &
             "VALUES (@p0, @p1, 'RR-NEW', '客户退回', '不开机', '上电无反应', '2026-12-02 08:30:00', '待维修')", p.Id, p.Barcode)
         Dim noRequest = NewProduct()
+        Dim c = NewChoices()
         Using form = OpenMain()
             form.TabRepairSource.SelectedIndex = 1
             form.TxtMarketSn.Text = p.Barcode
@@ -46,7 +47,12 @@ Public Class SearchTests
             form.TxtMarketSn.Text = noRequest.Barcode
             Assert.Equal({"未查询到报修记录！"}, MessagesOf(Sub() PressEnter(form.TxtMarketSn)))
             Assert.Equal({$"{noRequest.Name}:{noRequest.Barcode}"}, TreeTexts(form.TvwTestLog_Request.Nodes))
+            ' A commit now takes no request of the earlier barcode.
+            Choose(form, c, "更换主板")
+            form.BtnCommit.PerformClick()
         End Using
+        Dim record = Query("SELECT * FROM RepairLog WHERE SN = @p0", noRequest.Barcode).Rows.Cast(Of DataRow).Single()
+        Assert.Equal({0, ""}, {record("ProductId"), record("DocuNumber")})
     End Sub
 
     <Fact>
