@@ -375,11 +375,11 @@ Public Class FrmMain
     ''' Returns Nothing when the barcode has no row. Otherwise only the first row is read.
     ''' </summary>
     Private Function GetBarcodeInfo(barcode As String) As SnListResult
-        Dim El_table = UTS_Core.UTSModule.DbConnect.DbConnector.GetRemoteBarcode(barcode)
-        If El_table.Rows.Count = 0 Then
+        Dim barcodeTable = UTS_Core.UTSModule.DbConnect.DbConnector.GetRemoteBarcode(barcode)
+        If barcodeTable.Rows.Count = 0 Then
             Return Nothing
         End If
-        Dim row = El_table(0)
+        Dim row = barcodeTable(0)
 
         Dim result As New SnListResult
         result.BarCode = barcode
@@ -438,23 +438,23 @@ Public Class FrmMain
             End If
             sTreeNode.Tag = stationLog
             For Each bcLog In stationLog.BarcodeTestLogs
-                Dim btn As TreeNode
+                Dim bcTreeNode As TreeNode
                 If Not bcLog.Result.HasValue Then
-                    btn = sTreeNode.Nodes.Add($"{bcLog.TimeString}")
-                    btn.ForeColor = Color.Gray
+                    bcTreeNode = sTreeNode.Nodes.Add($"{bcLog.TimeString}")
+                    bcTreeNode.ForeColor = Color.Gray
                 ElseIf bcLog.Result Then
-                    btn = sTreeNode.Nodes.Add($"{bcLog.TimeString}  Pass")
-                    btn.ForeColor = Color.Green
+                    bcTreeNode = sTreeNode.Nodes.Add($"{bcLog.TimeString}  Pass")
+                    bcTreeNode.ForeColor = Color.Green
                 Else
-                    btn = sTreeNode.Nodes.Add($"{bcLog.TimeString}  Fail")
-                    btn.ForeColor = Color.Red
+                    bcTreeNode = sTreeNode.Nodes.Add($"{bcLog.TimeString}  Fail")
+                    bcTreeNode.ForeColor = Color.Red
                 End If
 
                 For Each kv In bcLog.Fileds
-                    btn.Nodes.Add($"{kv.Key} : {kv.Value}")
+                    bcTreeNode.Nodes.Add($"{kv.Key} : {kv.Value}")
                 Next
-                btn.Collapse()
-                btn.Tag = bcLog
+                bcTreeNode.Collapse()
+                bcTreeNode.Tag = bcLog
             Next
             sTreeNode.Expand()
         Next
@@ -682,7 +682,7 @@ Public Class FrmMain
                 ' log id.
                 If TabRepairSource.SelectedIndex = 1 Then
                     Dim wherestr = $"`{UTS_Core.UTSModule.DbTableModel.Customer.RepairLogTable.ColNames.SN}` = '{SqlEscape(currSn)}' order by id desc limit 1"
-                    Dim __id = CType(db.ExecuteScalar(db.CmdHelper.DbSearch(UTS_Core.UTSModule.UtsDb.RemotePrivateDb, $"{UTS_Core.UTSModule.DbTableModel.Customer.RepairLogTable.ColNames.ID}",
+                    Dim repairLogId = CType(db.ExecuteScalar(db.CmdHelper.DbSearch(UTS_Core.UTSModule.UtsDb.RemotePrivateDb, $"{UTS_Core.UTSModule.DbTableModel.Customer.RepairLogTable.ColNames.ID}",
                                                           proLogTable, wherestr)), Integer)
 
                     ' Only the newest request of the barcode, the one shown in the tree, is closed.
@@ -692,7 +692,7 @@ Public Class FrmMain
                     fileds.Clear()
                     fileds.Add($"{UTS_Core.UTSModule.DbTableModel.Customer.RepairRequestTable.ColNames.Progress}", "已维修")
                     fileds.Add($"{UTS_Core.UTSModule.DbTableModel.Customer.RepairRequestTable.ColNames.RepairResult}", $"{_RepairResult.Item(CboRepairResult.Text)}")
-                    fileds.Add($"{UTS_Core.UTSModule.DbTableModel.Customer.RepairRequestTable.ColNames.RepairDoneLogId}", $"{__id}")
+                    fileds.Add($"{UTS_Core.UTSModule.DbTableModel.Customer.RepairRequestTable.ColNames.RepairDoneLogId}", $"{repairLogId}")
                     fileds.Add($"{UTS_Core.UTSModule.DbTableModel.Customer.RepairRequestTable.ColNames.RepairUserId}", $"{UserInfo.UserId}")
                     SqlCmd = db.CmdHelper.DbUpdate(UTS_Core.UTSModule.UtsDb.RemotePrivateDb, UTS_Core.UTSModule.DbTableModel.Customer.RepairRequestTable.TableName, fileds, wherestr)
                     db.ExecuteNonQuery(SqlCmd)
