@@ -172,8 +172,7 @@ Public Class FrmMain
     Private Sub ShowLoginForm()
         If UTS_Core.UTSModule.Login.LoginParams.IsShowLoginForm Then
             Using form As New UTS_Core.UTSModule.Login.LoginForm
-                Dim _result = form.ShowDialog()
-                If _result = DialogResult.OK Then
+                If form.ShowDialog() = DialogResult.OK Then
                     UserInfo = form.UserLoginInfo
                     Lic = form.UserLicense
                 Else
@@ -255,7 +254,6 @@ Public Class FrmMain
         _productRepairData.RepairType = -1
     End Sub
     Private Sub BtnSearch_Click(sender As Object, e As EventArgs)
-        Dim barcode As String = TxtDevSn.Text
         SearchRepairRecord(TxtDevSn.Text)
         TxtDevSn.Focus()
         TxtDevSn.SelectAll()
@@ -784,10 +782,8 @@ Public Class FrmMain
     ''' </summary>
     Public Sub ExecuteCmd(filePath As String)
         Dim myprocess As Process
-        Dim myStartinfo As ProcessStartInfo
         myprocess = New Process()
-        myStartinfo = myprocess.StartInfo
-        myStartinfo.FileName = filePath
+        myprocess.StartInfo.FileName = filePath
 
         Try
 
